@@ -15,13 +15,8 @@ Public Class ConfigChanger
 
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
 
-        Dim strReturn As DialogResult
-
-        strReturn = fbdFolderBrowser.ShowDialog()
-
-
             ' Cancelling the dialog leaves the previous path, colour and button state unchanged.
-            Select Case strReturn
+            Select Case fbdFolderBrowser.ShowDialog()
                 Case Windows.Forms.DialogResult.OK
                     txtSimplicityFolder.Text = (fbdFolderBrowser.SelectedPath)
 
