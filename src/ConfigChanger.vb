@@ -82,7 +82,7 @@ Public Class ConfigChanger
             objWriter = New System.IO.StreamWriter(txtSimplicityFolder.Text & "\autoloaderIP.config")
 
             objWriter.WriteLine("<CONFIGURATION>  ")
-            objWriter.WriteLine(Chr(9) & "<config RemoteServer1=" & Chr(34) & "http://simplicity.kassonkeller.com" & Chr(34) & "/>")
+            objWriter.WriteLine(vbTab & "<config RemoteServer1=" & ControlChars.Quote & "http://simplicity.kassonkeller.com" & ControlChars.Quote & "/>")
             ' Write rather than WriteLine, so the file ends without a trailing newline.
             objWriter.Write("</CONFIGURATION>")
 
@@ -100,8 +100,8 @@ Public Class ConfigChanger
             Catch ex2 As Exception
             End Try
 
-            MessageBox.Show("This application failed to update 'autoloaderIP.config'." & Chr(13) & Chr(10) & "This is most likely due to a lack of Windows permissions," & Chr(13) & Chr(10) & "or another program is using the file this program is trying to modify." _
-             & vbCrLf & vbCrLf & "The error information is displayed below:" & vbCrLf & vbCrLf & ex.GetType.ToString() & Chr(13) & Chr(10) & ex.Message.ToString() & Chr(13) & Chr(10) & ex.StackTrace.ToString(), "Update Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("This application failed to update 'autoloaderIP.config'." & vbCrLf & "This is most likely due to a lack of Windows permissions," & vbCrLf & "or another program is using the file this program is trying to modify." _
+             & vbCrLf & vbCrLf & "The error information is displayed below:" & vbCrLf & vbCrLf & ex.GetType.ToString() & vbCrLf & ex.Message.ToString() & vbCrLf & ex.StackTrace.ToString(), "Update Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -115,8 +115,8 @@ Public Class ConfigChanger
             objWriter = New System.IO.StreamWriter(txtSimplicityFolder.Text & "\paradigmIP.config")
 
             objWriter.WriteLine("<CONFIGURATION>  ")
-            objWriter.WriteLine(Chr(9) & "<config RemoteServer1=" & Chr(34) & "http://simplicity.kassonkeller.com" & Chr(34) & "/>" & Chr(9))
-            objWriter.WriteLine(Chr(9) & "<config SqlSeverConnectionString=" & Chr(34) & "server=simplicity.kassonkeller.com" & Chr(34) & "/>")
+            objWriter.WriteLine(vbTab & "<config RemoteServer1=" & ControlChars.Quote & "http://simplicity.kassonkeller.com" & ControlChars.Quote & "/>" & vbTab)
+            objWriter.WriteLine(vbTab & "<config SqlSeverConnectionString=" & ControlChars.Quote & "server=simplicity.kassonkeller.com" & ControlChars.Quote & "/>")
             objWriter.Write("</CONFIGURATION>")
 
             objWriter.Close()
@@ -132,8 +132,8 @@ Public Class ConfigChanger
             Catch ex2 As Exception
             End Try
 
-            MessageBox.Show("This application failed to update 'paradigmIP.config'." & Chr(13) & Chr(10) & "This is most likely due to a lack of Windows permissions," & Chr(13) & Chr(10) & "or another program is using the file this program is trying to modify." _
-             & vbCrLf & vbCrLf & "The error information is displayed below:" & vbCrLf & vbCrLf & ex.GetType.ToString() & Chr(13) & Chr(10) & ex.Message.ToString() & Chr(13) & Chr(10) & ex.StackTrace.ToString(), "Update Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("This application failed to update 'paradigmIP.config'." & vbCrLf & "This is most likely due to a lack of Windows permissions," & vbCrLf & "or another program is using the file this program is trying to modify." _
+             & vbCrLf & vbCrLf & "The error information is displayed below:" & vbCrLf & vbCrLf & ex.GetType.ToString() & vbCrLf & ex.Message.ToString() & vbCrLf & ex.StackTrace.ToString(), "Update Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
