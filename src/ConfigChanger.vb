@@ -101,7 +101,7 @@ Public Class ConfigChanger
             End Try
 
             MessageBox.Show("This application failed to update 'autoloaderIP.config'." & vbCrLf & "This is most likely due to a lack of Windows permissions," & vbCrLf & "or another program is using the file this program is trying to modify." _
-             & vbCrLf & vbCrLf & "The error information is displayed below:" & vbCrLf & vbCrLf & ex.GetType.ToString() & vbCrLf & ex.Message.ToString() & vbCrLf & ex.StackTrace.ToString(), "Update Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
+             & vbCrLf & vbCrLf & "The error information is displayed below:" & vbCrLf & vbCrLf & ex.GetType.ToString() & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, "Update Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -133,7 +133,7 @@ Public Class ConfigChanger
             End Try
 
             MessageBox.Show("This application failed to update 'paradigmIP.config'." & vbCrLf & "This is most likely due to a lack of Windows permissions," & vbCrLf & "or another program is using the file this program is trying to modify." _
-             & vbCrLf & vbCrLf & "The error information is displayed below:" & vbCrLf & vbCrLf & ex.GetType.ToString() & vbCrLf & ex.Message.ToString() & vbCrLf & ex.StackTrace.ToString(), "Update Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
+             & vbCrLf & vbCrLf & "The error information is displayed below:" & vbCrLf & vbCrLf & ex.GetType.ToString() & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, "Update Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
